@@ -116,6 +116,7 @@ Class Talker
             End If
         ElseIf lastQuestion.Equals("wassup") Then
             If talkstr.StartsWith("not") Or talkstr.Contains("nuthin") Or talkstr.Contains("nothing") Then
+                lastQuestion = ""
                 vox.Speak("Your responses are so generic that it makes a computer jealous")
             Else
                 vox.Speak("You are supposed to say nothing")
@@ -490,18 +491,18 @@ Class Talker
             ' "x" marks that no pronoun was found. The checks are plain substring tests, and the
             ' first match wins.
             Dim thatguy As String = "x"
-            If talkstr.Contains("he") Then
-                thatguy = "he"
-            ElseIf talkstr.Contains("it") Then
-                thatguy = "it"
-            ElseIf talkstr.Contains("she") Then
+            If talkstr.Contains("she") Then
                 thatguy = "she"
             ElseIf talkstr.Contains("they") Then
                 thatguy = "they"
+            ElseIf talkstr.Contains("he") Then
+                thatguy = "he"
+            ElseIf talkstr.Contains("it") Then
+                thatguy = "it"
             ElseIf talkstr.Contains("we") Then
                 ' Pronouns are swapped to the speaker's point of view. "we" becomes "you guys".
                 thatguy = "you guys"
-            ElseIf talkstr.Contains(" I ") Then
+            ElseIf talkstr.Contains(" i ") Then
                 thatguy = "you"
             ElseIf talkstr.Contains(" you ") Then
                 thatguy = "I"

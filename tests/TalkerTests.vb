@@ -92,12 +92,17 @@ Public Class TalkerTests
     End Sub
 
     <Fact>
-    Public Sub NiceToMeetYouStaysUntilReturned()
+    Public Sub GreetingQuestionsStayUntilAnswered()
         Talker.lastQuestion = "nicetomeetyou"
         Assert.StartsWith("Learn some manners.", Reply("not nice"))
         Assert.Equal("nicetomeetyou", Talker.lastQuestion)
         Assert.StartsWith("Even though we are talking", Reply("nice to meet you too"))
         Assert.Equal("", Talker.lastQuestion)
+
+        Talker.lastQuestion = "wassup"
+        Assert.Equal("You are supposed to say nothing", Reply("the sky"))
+        Assert.Equal("Your responses are so generic that it makes a computer jealous", Reply("nothing"))
+        Assert.Equal("hi", Reply("say hi"))
     End Sub
 
     <Fact>
@@ -143,6 +148,14 @@ Public Class TalkerTests
         Assert.StartsWith("Really? i think cats too.", Reply("i think cats rule"))
         Assert.Equal("Keep thinking, you'll figure it out.", Reply("i don't know why."))
         Assert.Equal("Yeah why not?", Reply("even so"))
+    End Sub
+
+    <Theory>
+    <InlineData("even she did that", "she")>
+    <InlineData("even they left", "they")>
+    <InlineData("even i cried", "you")>
+    Public Sub EvenNamesWhoDidIt(ByVal line As String, ByVal who As String)
+        Assert.Equal(who & " did such a thing? Interesting", Reply(line))
     End Sub
 
     <Fact>

@@ -446,13 +446,15 @@ Class Talker
 
         ElseIf talkstr.Contains("sucks") Or talkstr.Contains("blows") Or talkstr.Contains("is gay") Then
             vox.Speak("Who really cares")
-        ElseIf talkstr.Contains("dick") Or talkstr.Contains("bullshit") Or talkstr.Contains("bullcrap") Or talkstr.Contains("penis") Or talkstr.Contains("fuck") Or talkstr.Contains("gay") Or talkstr.Contains("damn you") Or talkstr.Contains("suck") Or talkstr.Contains("vagina") Then
+        ElseIf talkstr.Contains("dick") Or talkstr.Contains("bullshit") Or talkstr.Contains("bullcrap") Or talkstr.Contains("penis") Or (talkstr.Contains("fuck") And Not talkstr.Contains("fuck my life")) Or talkstr.Contains("gay") Or talkstr.Contains("damn you") Or talkstr.Contains("suck") Or talkstr.Contains("vagina") Then
             vox.Speak("Get your mouth out of the gutter.")
 
         ElseIf (talkstr.Contains("awesome") Or talkstr.Contains("crazy") Or talkstr.Contains("wonderful") Or talkstr.Contains("smart")) And (talkstr.Contains("this") Or talkstr.Contains("galsavel") Or talkstr.Contains("you")) Then
             vox.Speak("I am flattered. Thank you.")
         ElseIf talkstr.Contains("can you") Or talkstr.Contains("will you") Then
             vox.Speak("Maybe")
+        ElseIf talkstr.StartsWith("how do you") Or talkstr.StartsWith("how do i") Then
+            vox.Speak("If you look closely, the answers are already inside you.")
         ElseIf talkstr.Contains("how do") Or talkstr.Contains("how are") Then
             vox.Speak("It is magic. Do not question it.")
 
@@ -515,8 +517,6 @@ Class Talker
             End If
         ElseIf talkstr.Contains("dratara") Then
             vox.Speak("All I heard was Dratara is awesome.")
-        ElseIf talkstr.StartsWith("how do you") Or talkstr.StartsWith("how do i") Then
-            vox.Speak("If you look closely, the answers are already inside you.")
         ElseIf talkstr.StartsWith("does ") Or talkstr.StartsWith("do ") Then
             vox.Speak("Most likely, yes.")
 
